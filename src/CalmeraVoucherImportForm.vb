@@ -53,7 +53,7 @@ Public Class CalmeraVoucherImportForm
                         Try
                             dt = LeerExcel(FilePath)
                         Catch ex As Exception
-
+                            dt = Nothing
                         End Try
 
                         If dt IsNot Nothing Then
@@ -216,7 +216,7 @@ Public Class CalmeraVoucherImportForm
                 Try
                     dt = LeerExcel(File.FullName)
                 Catch ex As Exception
-
+                    dt = Nothing
                 End Try
 
                 If dt IsNot Nothing Then
