@@ -47,7 +47,12 @@ Namespace LORVAVEX.MINETRA.WinForms.Common.Classes
                 Next
                 book.SaveAs(path)
             End Using
-            Process.Start(path)
+            ' Mono hands a document to the desktop's program only through xdg-open.
+            If Environment.OSVersion.Platform = PlatformID.Unix Then
+                Process.Start("xdg-open", $"""{path}""")
+            Else
+                Process.Start(path)
+            End If
         End Sub
     End Class
 
