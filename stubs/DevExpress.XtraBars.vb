@@ -11,12 +11,6 @@ Namespace DevExpress.XtraBars
 
     Public Class ItemClickEventArgs
         Inherits EventArgs
-
-        Public ReadOnly Property Item As BarItem
-
-        Public Sub New(item As BarItem)
-            Me.Item = item
-        End Sub
     End Class
 
     Public Class BarItem
@@ -49,7 +43,7 @@ Namespace DevExpress.XtraBars
         ''' </summary>
         Friend Function CreateLink(link As Control) As Control
             link.Text = Caption
-            AddHandler link.Click, Sub() RaiseEvent ItemClick(Me, New ItemClickEventArgs(Me))
+            AddHandler link.Click, Sub() RaiseEvent ItemClick(Me, New ItemClickEventArgs)
             m_Links.Add(link)
             Return link
         End Function

@@ -45,14 +45,11 @@ Namespace DevExpress.Utils
     End Class
 
     ''' <summary>
-    ''' The images of an ImageCollection as the designer keeps them in the form's resources; the
-    ''' resource reader hands it the stream of the resource's file.
+    ''' The images of an ImageCollection as the designer keeps them in the form's resources. The
+    ''' resource reader creates it from the stream of the resource's file; nothing reads them here.
     ''' </summary>
     Public Class ImageCollectionStreamer
-        Public ReadOnly Property Image As Image
-
         Public Sub New(stream As IO.Stream)
-            Image = Image.FromStream(stream)
         End Sub
     End Class
 
