@@ -376,8 +376,8 @@ Public Class CalmeraVoucherImportForm
 
     Private Sub BarButtonItem1_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarButtonItem1.ItemClick
 
+        If Not Me.bEnableEvents Then Return
         Try
-            If Not Me.bEnableEvents Then Return
             SetProgramMessage("Ejecutando reporte de información importanda")
             Cursor = Cursors.WaitCursor
             Me.bEnableEvents = False
@@ -403,9 +403,8 @@ Public Class CalmeraVoucherImportForm
     End Sub
 
     Private Sub BarButtonItem2_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarButtonItem2.ItemClick
+        If Not Me.bEnableEvents Then Return
         Try
-
-            If Not Me.bEnableEvents Then Return
             SetProgramMessage("Generando vista previa")
             Cursor = Cursors.WaitCursor
             Me.bEnableEvents = False
@@ -421,8 +420,8 @@ Public Class CalmeraVoucherImportForm
     End Sub
 
     Private Sub BarButtonItem4_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarButtonItem4.ItemClick
+        If Not Me.bEnableEvents Then Return
         Try
-            If Not Me.bEnableEvents Then Return
             SetProgramMessage("Exportando datos a Excel")
             Cursor = Cursors.WaitCursor
             Me.bEnableEvents = False

@@ -61,4 +61,14 @@ Public Class GridTests
             Sql("UPDATE reports SET report_key = 'scr_InfoImportCalmera' WHERE report_key = 'scr_off'")
         End Try
     End Sub
+
+    <Fact>
+    Public Sub TheOtherButtonsLeaveARunningImportGuarded()
+        Dim guard As Reflection.FieldInfo = GetType(LORVAVEX.MINETRA.WinForms.eBookGeneralRibbonForm).GetField("bEnableEvents", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        guard.SetValue(Form, False)
+        For Each caption As String In {"Información Importada", "Vista Previa", "Exportar Excel"}
+            Click(caption)
+            Assert.False(guard.GetValue(Form), caption)
+        Next
+    End Sub
 End Class
