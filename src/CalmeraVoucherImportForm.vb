@@ -155,8 +155,8 @@ Public Class CalmeraVoucherImportForm
         Calmera_BAL = New CLS_CalmeraImportExcel_BAL
 
         ' Quotes are doubled so an apostrophe in a UUID cannot end the string literal in the
-        ' Select filter. The check runs only against the snapshot passed in, and records saved
-        ' during this run are not added to it.
+        ' Select filter. Each record saved is added to the table passed in, so a UUID repeated
+        ' later in the same run is found too.
         Dim dtRow() As DataRow = dtInfoCalmera.Select($"UUID = '{row("UUID").ToString().Replace("'", "''")}'")
         If dtRow.Length = 0 Then
             With Calmera_info
@@ -165,6 +165,7 @@ Public Class CalmeraVoucherImportForm
                 .UUID = row("UUID").ToString
             End With
             Calmera_BAL.Save(Calmera_info)
+            dtInfoCalmera.Rows.Add(Calmera_info.FolioInterno, Calmera_info.FechaCaptura, Calmera_info.UUID)
 
             Dim drow As DataRow = m_DataSource.NewRow()
             drow("Archivo") = NombreDeArchivo

@@ -25,11 +25,11 @@ Public Class ImportTests
     <Fact>
     Public Sub ImportExcelSavesNewUuidsListsStoredOnesAndArchivesTheFile()
         Sql("INSERT INTO calmera_vouchers (folio_interno, fecha_captura, uuid) VALUES ('F-0', now(), 'U-2')")
-        Dim path As String = Book("calmera.xlsx", Voucher("U-1"), Voucher("U-2"), Voucher("U-3"))
+        Dim path As String = Book("calmera.xlsx", Voucher("U-1"), Voucher("U-2"), Voucher("U-3"), Voucher("U-1"))
 
         Click("Importar Excel", path, "Yes")
 
-        Assert.Equal({"calmera|F-U-1|U-1|Importado OK", "calmera|F-U-2|U-2|El UUID ya existe", "calmera|F-U-3|U-3|Importado OK"}, GridRows())
+        Assert.Equal({"calmera|F-U-1|U-1|Importado OK", "calmera|F-U-2|U-2|El UUID ya existe", "calmera|F-U-3|U-3|Importado OK", "calmera|F-U-1|U-1|El UUID ya existe"}, GridRows())
         Assert.Equal(3, Sql("SELECT * FROM calmera_vouchers").Rows.Count)
         Assert.Equal(New Date(2024, 3, 15), Sql("SELECT fecha_captura FROM calmera_vouchers WHERE uuid = 'U-3'").Rows(0)(0))
         Assert.False(IO.File.Exists(path))
