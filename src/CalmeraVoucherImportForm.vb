@@ -169,9 +169,7 @@ Public Class CalmeraVoucherImportForm
 
             Dim drow As DataRow = m_DataSource.NewRow()
             drow("Archivo") = NombreDeArchivo
-            ' DataTable column names match case-insensitively, so "Foliointerno" writes the
-            ' FolioInterno column.
-            drow("Foliointerno") = row("FolioInterno").ToString()
+            drow("FolioInterno") = row("FolioInterno").ToString()
             drow("FHACaptura") = row("FHACaptura").ToString()
             drow("UUID") = row("UUID").ToString()
             drow("Mensaje") = "Importado OK"
@@ -179,7 +177,7 @@ Public Class CalmeraVoucherImportForm
         Else
             Dim drow As DataRow = m_DataSource.NewRow()
             drow("Archivo") = NombreDeArchivo
-            drow("Foliointerno") = row("FolioInterno").ToString()
+            drow("FolioInterno") = row("FolioInterno").ToString()
             drow("FHACaptura") = row("FHACaptura").ToString()
             drow("UUID") = row("UUID").ToString()
             drow("Mensaje") = "El UUID ya existe"
