@@ -33,8 +33,8 @@ Public Class CalmeraVoucherImportForm
                 Calmera_info = New CLS_CalmeraImportExcel_Info
                 Calmera_BAL = New CLS_CalmeraImportExcel_BAL
 
-                Dim dt As DataTable = New DataTable
-                Dim dtInfoCalmera As DataTable = New DataTable
+                Dim dt As DataTable
+                Dim dtInfoCalmera As DataTable
                 Dim FilePath As String = CLS_FileAccess.PerformOpenFileDialog("Importacion de xlsx", "xlsx files (*.xlsx)|*.xlsx", ".xlsx")
 
                 If Not String.IsNullOrWhiteSpace(FilePath) Then
@@ -199,9 +199,9 @@ Public Class CalmeraVoucherImportForm
 
             Calmera_info = New CLS_CalmeraImportExcel_Info
             Calmera_BAL = New CLS_CalmeraImportExcel_BAL
-            Dim dt As DataTable = New DataTable
+            Dim dt As DataTable
 
-            Dim dtInfoCalmera As DataTable = New DataTable
+            Dim dtInfoCalmera As DataTable
             ' The stored records are loaded once for all files in the folder.
             dtInfoCalmera = Calmera_BAL.GetInfoCalmera()
 
@@ -297,7 +297,7 @@ Public Class CalmeraVoucherImportForm
             App = New Microsoft.Office.Interop.Excel.Application
             Book = App.Workbooks.Open(FilePath)
             Hoja = CType(Book.Worksheets(1), Microsoft.Office.Interop.Excel.Worksheet)
-            Rango = CType(Hoja.UsedRange, Microsoft.Office.Interop.Excel.Range)
+            Rango = Hoja.UsedRange
             ' Starts at 2 because the first row of the used range is treated as the header.
             ' Columns 1, 2 and 3 are read as folio, capture date and UUID.
             For i As Integer = 2 To Rango.Rows.Count

@@ -48,7 +48,7 @@ Namespace Microsoft.Office.Interop.Excel
             m_Sheet = sheet
         End Sub
 
-        Public ReadOnly Property UsedRange As Object
+        Public ReadOnly Property UsedRange As Range
             Get
                 Return New Range(m_Sheet.RangeUsed())
             End Get
